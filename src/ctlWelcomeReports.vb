@@ -176,3 +176,41 @@ Public Class ListBoxBinder
         fld.Value = fld.Value.TrimEnd(",")
     End Sub
 End Class
+
+Public Class NotifyBoxBinder
+    Dim fld As Calsatia.IssueField
+    WithEvents chk As CheckBox
+    Public Sub New(ByVal fld As Calsatia.IssueField, ByVal chk As CheckBox)
+        Me.fld = fld
+        Me.chk = chk
+        chk.Checked = fld.SendNotification
+    End Sub
+
+    Private Sub chk_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk.CheckedChanged
+        fld.SendNotification = chk.Checked
+    End Sub
+End Class
+
+Public Class DateBinder
+    Dim fld As Calsatia.IssueField
+    Dim dateFormat As String
+    WithEvents picker As DateTimePicker
+    Public Sub New(ByVal fld As Calsatia.IssueField, ByVal picker As DateTimePicker, ByVal dateFormat As String)
+        Me.fld = fld
+        Me.dateFormat = dateFormat
+        picker.Format = DateTimePickerFormat.Custom
+        ' An empty value shows a blank picker and stays empty until a date is picked.
+        If fld.Value = "" Then
+            picker.CustomFormat = " "
+        Else
+            picker.CustomFormat = dateFormat
+            picker.Value = DateTime.ParseExact(fld.Value, dateFormat, Globalization.CultureInfo.InvariantCulture)
+        End If
+        Me.picker = picker
+    End Sub
+
+    Private Sub picker_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles picker.ValueChanged
+        picker.CustomFormat = dateFormat
+        fld.Value = picker.Value.ToString(dateFormat, Globalization.CultureInfo.InvariantCulture)
+    End Sub
+End Class
