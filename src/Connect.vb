@@ -406,7 +406,9 @@ Public Class Connect
         If isLogedOn Then Return True
         ' A blank interval turns version checks off.
         If Settings.AppSetting("versioncheckinterval") <> "" Then
-            Dim lastVersionCheck As DateTime = DateTime.Parse(Settings.AppSetting("lastversioncheck"))
+            ' With no last check stored, lastVersionCheck stays DateTime.MinValue and the check runs.
+            Dim lastVersionCheck As DateTime
+            DateTime.TryParse(Settings.AppSetting("lastversioncheck"), lastVersionCheck)
             ' The interval setting is converted to a number of days. With interval 7 and a
             ' last check on day D, the check runs on D+7 or any later day, and today is saved
             ' as the new last check.

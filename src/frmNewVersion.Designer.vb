@@ -44,7 +44,7 @@ Partial Class frmNewVersion
         Me.txtDetails.ReadOnly = True
         Me.txtDetails.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.txtDetails.Size = New System.Drawing.Size(360, 96)
-        Me.txtDetails.TabIndex = 1
+        Me.txtDetails.TabIndex = 3
         '
         'lnkDownload
         '
@@ -59,7 +59,7 @@ Partial Class frmNewVersion
         Me.btnClose.Location = New System.Drawing.Point(276, 168)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(100, 24)
-        Me.btnClose.TabIndex = 3
+        Me.btnClose.TabIndex = 0
         Me.btnClose.Text = "Close"
         '
         'frmNewVersion

@@ -59,7 +59,7 @@ Partial Class frmSettings
         '
         Me.Label1.Location = New System.Drawing.Point(16, 50)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(240, 12)
+        Me.Label1.Size = New System.Drawing.Size(240, 16)
         Me.Label1.TabIndex = 1
         Me.Label1.Text = "Check for a new version every (days):"
         '
