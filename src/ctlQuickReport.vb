@@ -101,6 +101,7 @@ Public Class ctlQuickReport
             With IssueFrm
                 .BTService = Me.BTService
                 .Win = wnd
+                .DateFormat = cnObj.DateFormat
                 .Dock = DockStyle.Fill
                 .ShowIssue(TempIs)
             End With
