@@ -165,6 +165,14 @@ Public Class Connect
                     End If
                 Catch
                 End Try
+                Try
+                    ' A new issue from each selected task, on the Task List's context menu.
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "NewIssueTask", "New Issue", "New Issue", False, 2, New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    If Not objCommand Is Nothing Then
+                        objCommand.AddControl(cdb("Task List"), 1)
+                    End If
+                Catch
+                End Try
 
             Catch eX2 As Exception
                 MessageBox.Show(eX2.Message)
