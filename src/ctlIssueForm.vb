@@ -61,7 +61,7 @@ Public Class ctlIssueForm
           ' the failure.
           Try
             Issue.FieldsArray(1).Value = "File: " & NewIssueTask.FileName
-            Issue.FieldsArray(1).Value &= ControlChars.CrLf & "Line: " & NewIssueTask.Line
+            Issue.FieldsArray(1).Value &= ControlChars.Lf & "Line: " & NewIssueTask.Line
           Catch
           End Try
         End If

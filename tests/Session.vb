@@ -67,6 +67,14 @@ Public Class Session
         Ui.Messages.Clear()
     End Sub
 
+    ''' <summary>View Issue from the toolbar, with the issue of this number shown.</summary>
+    Public Function ViewIssue(ByVal number As String) As ctlIssueForm
+        Toolbar("View Issue")
+        ViewIssue = Window(Of ctlIssueForm)("View Issue")
+        Ui.Fill(ViewIssue, "txtNum", number)
+        Ui.Click(ViewIssue, "btnShow")
+    End Function
+
     ''' <summary>The control of the newest tool window with this caption.</summary>
     Public Function Window(Of T As Control)(ByVal caption As String) As T
         Return Host.ToolWindowTabs.TabPages.Cast(Of TabPage).Last(Function(p) p.Text = caption).Controls.OfType(Of T).Single()

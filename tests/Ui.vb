@@ -35,8 +35,11 @@ Public Class Ui
             Dim act As Action(Of Form) = Answers.Dequeue()
             Answering = True
             f.BeginInvoke(New MethodInvoker(Sub()
-                                                act(f)
-                                                Answering = False
+                                                Try
+                                                    act(f)
+                                                Finally
+                                                    Answering = False
+                                                End Try
                                             End Sub))
         ElseIf Not Answering Then
             Seen.Add(f)
