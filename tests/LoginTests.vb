@@ -115,4 +115,33 @@ Public Class LoginTests
             Assert.Equal("Version 1.02 VS2005 beta", version)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub VersionCheckRunsWhenNoCheckIsStoredAndNotAgainTheSameDay()
+        Session.StoreSettings("acc", "acme", "user", "alice", "pass", "alice-pass", "versioncheckinterval", "7")
+        Using s As New Session(keepSettings:=True)
+            s.Toolbar("View Issue")
+            Assert.Single(Application.OpenForms.OfType(Of frmNewVersion))
+        End Using
+        Using s As New Session(keepSettings:=True)
+            s.Toolbar("View Issue")
+            Assert.Empty(Application.OpenForms.OfType(Of frmNewVersion))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsDialogRefusesAnIntervalThatIsNotANumberAndCancelKeepsTheSettings()
+        Session.StoreSettings("versioncheckinterval", "3")
+        Using s As New Session(keepSettings:=True)
+            s.Ui.Answer(Sub(f)
+                            Ui.Fill(f, "txtInterval", "weekly")
+                            Ui.Click(f, "btnOK")
+                            Ui.Click(f, "btnCancel")
+                        End Sub)
+            s.Menu("Settings...")
+            Assert.Equal("Please type the number of days between version checks, or leave it blank", s.Ui.Messages.Single())
+            Settings.LoadSetting()
+            Assert.Equal("3", Settings.AppSetting("versioncheckinterval"))
+        End Using
+    End Sub
 End Class

@@ -23,7 +23,7 @@ Public Class SettingsTests
     End Sub
 End Class
 
-Public Class DateBinderTests
+Public Class BinderTests
     <Fact>
     Public Sub DateBinderReadsAndWritesTheAccountsFormat()
         Dim fld As New IssueField With {.Value = "05/03/2024"}
@@ -36,5 +36,28 @@ Public Class DateBinderTests
         Dim empty As New IssueField With {.Value = ""}
         Dim binder2 As New DateBinder(empty, New DateTimePicker, "dd/MM/yyyy")
         Assert.Equal("", empty.Value)
+    End Sub
+
+    <Fact>
+    Public Sub BindersWriteCheckBoxesListsAndNotificationsInTheServicesForm()
+        Dim blocker As New IssueField With {.Value = "Yes"}
+        Dim chk As New CheckBox
+        Dim chkBinder As New CheckBoxBinder(blocker, chk)
+        Assert.True(chk.Checked)
+        chk.Checked = False
+        Assert.Equal("", blocker.Value)
+
+        Dim platforms As New IssueField With {.Value = "Linux", .ValueList = {"Windows", "Linux", "Mac, old"}}
+        Dim lst As New ListBox With {.SelectionMode = SelectionMode.MultiExtended}
+        Dim lstBinder As New ListBoxBinder(platforms, lst)
+        Assert.Equal({"Linux"}, lst.SelectedItems.Cast(Of String))
+        lst.SetSelected(2, True)
+        Assert.Equal("Linux,Mac" & Chr(199) & " old", platforms.Value)
+
+        Dim status As New IssueField With {.SendNotification = False}
+        Dim notify As New CheckBox
+        Dim notifyBinder As New NotifyBoxBinder(status, notify)
+        notify.Checked = True
+        Assert.True(status.SendNotification)
     End Sub
 End Class

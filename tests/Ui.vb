@@ -29,7 +29,6 @@ Public Class Ui
         If f.GetType().Name = "MessageBoxForm" Then
             Seen.Add(f)
             Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-            Console.WriteLine("MSG: " & Messages.Last())
             f.BeginInvoke(New MethodInvoker(AddressOf f.Controls.OfType(Of Button).First().PerformClick))
         ElseIf Not Answering AndAlso Answers.Count > 0 Then
             Dim act As Action(Of Form) = Answers.Dequeue()

@@ -5,4 +5,4 @@ cd "$(dirname "$0")"
 dotnet build tests.vbproj -nologo -v:q
 export MONO_IOMAP=all
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-xvfb-run -a mono "$runner" bin/Debug/net48/tests.dll -parallel none -noshadow "$@"
+timeout 1200 xvfb-run -a mono "$runner" bin/Debug/net48/tests.dll -parallel none -noshadow "$@"
