@@ -118,7 +118,7 @@ Namespace Microsoft.Web.Services2.Security
     ''' Names the token the message is signed with; the header carries that token.
     ''' </summary>
     Public Class MessageSignature
-        Public ReadOnly Token As Tokens.UsernameToken
+        Friend ReadOnly Token As Tokens.UsernameToken
 
         Public Sub New(ByVal token As Tokens.UsernameToken)
             Me.Token = token
@@ -130,9 +130,7 @@ End Namespace
 Namespace Microsoft.Web.Services2.Security.Tokens
 
     Public Enum PasswordOption
-        SendNone = 0
         SendHashed = 1
-        SendPlainText = 2
     End Enum
 
     Public Class UsernameToken
@@ -172,8 +170,8 @@ End Namespace
 Namespace Microsoft.Web.Services2.Attachments
 
     Public Class Attachment
-        Public ReadOnly ContentType As String
-        Public ReadOnly Stream As Stream
+        Friend ReadOnly ContentType As String
+        Friend ReadOnly Stream As Stream
 
         Public Sub New(ByVal contentType As String, ByVal stream As Stream)
             Me.ContentType = contentType
