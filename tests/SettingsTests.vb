@@ -1,17 +1,15 @@
 Imports SynoNix.Calsatia
 
 Public Class SettingsTests
-    Private ReadOnly SettingsFile As String = IO.Path.Combine(Utils.GetAddinPath(), "SynoNix.settings")
-
     <Fact>
     Public Sub SettingsSurviveSaveAndLoadWithThePasswordEncrypted()
-        IO.File.Delete(SettingsFile)
+        IO.File.Delete(Session.SettingsFile)
         Settings.LoadSetting()
         Assert.Equal("", "" & Settings.AppSetting("acc"))
 
         Settings.AppSetting("versioncheckinterval") = "7"
         Settings.UpdateLoginInfo("acme", "alice", "s3cret-pass")
-        Assert.DoesNotContain("s3cret-pass", IO.File.ReadAllText(SettingsFile))
+        Assert.DoesNotContain("s3cret-pass", IO.File.ReadAllText(Session.SettingsFile))
 
         Settings.AppSetting.Clear()
         Settings.LoadSetting()
@@ -19,7 +17,7 @@ Public Class SettingsTests
         Assert.Equal("alice", Settings.AppSetting.Item("user"))
         Assert.Equal("s3cret-pass", Settings.AppSetting("pass"))
         Assert.Equal("7", Settings.AppSetting("versioncheckinterval"))
-        IO.File.Delete(SettingsFile)
+        IO.File.Delete(Session.SettingsFile)
     End Sub
 End Class
 
