@@ -32,7 +32,7 @@ Public Class Connect
     Public ReadOnly Property DateFormat() As String
         Get
             ' An empty string marks the format as not fetched yet, so the service is asked
-            ' only on first use. If the service returns "", every read asks again.
+            ' on first use and again after a Relogin. If the service returns "", every read asks again.
             If _dateFormat = "" Then
                 ' In .NET format strings "mm" means minutes and "MM" means month, so a service
                 ' format such as "dd/mm/yyyy" becomes "dd/MM/yyyy" before dates are formatted
@@ -353,6 +353,7 @@ Public Class Connect
                     ' Relogin leaves isLogedOn unchanged, whatever the dialog returns.
                     Dim o As New frmLogin(BTService, Me, LoginMode.Relogin)
                     o.ShowDialog()
+                    _dateFormat = ""
                 Case "SynoNix.Connect.Login"
                     Dim o As New frmLogin(BTService, Me, LoginMode.Login)
                     ' Only an OK result marks the session as logged on; cancelling leaves the

@@ -199,7 +199,8 @@ Public Class DateBinder
         Me.fld = fld
         Me.dateFormat = dateFormat
         picker.Format = DateTimePickerFormat.Custom
-        ' An empty value shows a blank picker and stays empty until a date is picked.
+        ' An empty value shows a blank picker and stays empty until a date is picked;
+        ' opening the calendar takes the date it opens on, so that date can be picked too.
         If fld.Value = "" Then
             picker.CustomFormat = " "
         Else
@@ -209,8 +210,10 @@ Public Class DateBinder
         Me.picker = picker
     End Sub
 
-    Private Sub picker_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles picker.ValueChanged
+    Private Sub picker_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles picker.ValueChanged, picker.DropDown
         picker.CustomFormat = dateFormat
+        ' A new CustomFormat alone doesn't repaint the picker under Mono.
+        picker.Invalidate()
         fld.Value = picker.Value.ToString(dateFormat, Globalization.CultureInfo.InvariantCulture)
     End Sub
 End Class

@@ -49,6 +49,7 @@ Public Class LoginTests
     Public Sub ReloginOffersTheUsersAccountsAndChangesTheCurrentOne()
         Using s As New Session
             s.Login()
+            Assert.Equal("dd/MM/yyyy", s.Connect.DateFormat)
             Dim accounts() As Object = Nothing
             s.Ui.Answer(Sub(f)
                             Dim combo As ComboBox = Ui.Find(Of ComboBox)(f, "cboAccounts")
@@ -60,6 +61,7 @@ Public Class LoginTests
             Assert.Equal({"acme", "globex"}, accounts)
             Assert.Equal("Your current account has been changed to globex", s.Ui.Messages.Last())
             Assert.Equal("globex", s.Connect.Accc)
+            Assert.Equal("MM/dd/yyyy", s.Connect.DateFormat)
         End Using
     End Sub
 

@@ -32,8 +32,12 @@ Public Class BinderTests
         Assert.Equal("31/12/2025", fld.Value)
 
         Dim empty As New IssueField With {.Value = ""}
-        Dim binder2 As New DateBinder(empty, New DateTimePicker, "dd/MM/yyyy")
+        Dim emptyPicker As New DateTimePicker
+        Dim binder2 As New DateBinder(empty, emptyPicker, "dd/MM/yyyy")
         Assert.Equal("", empty.Value)
+        ' Picking the date that the empty field's picker already holds changes no value; the calendar's opening counts.
+        GetType(DateTimePicker).GetMethod("OnDropDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(emptyPicker, {EventArgs.Empty})
+        Assert.Equal(emptyPicker.Value.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), empty.Value)
     End Sub
 
     <Fact>

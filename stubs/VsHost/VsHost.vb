@@ -496,6 +496,8 @@ Public Class HostForm
 
     Public Shared Sub Main(ByVal args() As String)
         Application.EnableVisualStyles()
+        ' Like Visual Studio, report an exception thrown by the add-in's command or window and go on.
+        AddHandler Application.ThreadException, Sub(sender, e) MessageBox.Show(e.Exception.Message, e.Exception.GetType().Name)
         Application.Run(New HostForm(If(args.Length > 0, args(0), "")))
     End Sub
 End Class
