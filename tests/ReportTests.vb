@@ -14,7 +14,7 @@ Public Class ReportTests
             Assert.Equal({1, 2, 3}, CType(rep.dgrReport.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r(0)))
             Assert.Equal("All issues", rep.Parent.Text)
             rep.dgrReport.CurrentRowIndex = 0
-            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(rep.dgrReport, {EventArgs.Empty})
+            Ui.Raise(rep.dgrReport, "DoubleClick")
             Ui.Pump()
             Assert.Empty(s.Ui.Messages)
             Assert.Equal(New Date(2025, 6, 30), Ui.Find(Of DateTimePicker)(s.Window(Of ctlIssueForm)("Issue #1"), "due_date").Value.Date)

@@ -36,7 +36,7 @@ Public Class BinderTests
         Dim binder2 As New DateBinder(empty, emptyPicker, "dd/MM/yyyy")
         Assert.Equal("", empty.Value)
         ' Picking the date that the empty field's picker already holds changes no value; the calendar's opening counts.
-        GetType(DateTimePicker).GetMethod("OnDropDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(emptyPicker, {EventArgs.Empty})
+        Ui.Raise(emptyPicker, "DropDown")
         Assert.Equal(emptyPicker.Value.ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), empty.Value)
     End Sub
 

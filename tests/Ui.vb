@@ -69,6 +69,11 @@ Public Class Ui
         Find(Of Button)(f, name).PerformClick()
     End Sub
 
+    ''' <summary>Raises a control's event, such as DoubleClick, through its protected On method.</summary>
+    Public Shared Sub Raise(ByVal c As Control, ByVal eventName As String)
+        c.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Ticker.Dispose()
     End Sub
