@@ -58,6 +58,8 @@ Class SymEncryptObject
              SymmetricAlgorithm = _
              SymmetricAlgorithm.Create()
         Dim c_stream As CryptoStream
+        ' Only a string is read back: the binder refuses every type that the data names.
+        formatter.Binder = New StringOnlyBinder
 
 
         ' Read the encrypted bytes 
@@ -112,5 +114,13 @@ Class SymEncryptObject
         Return salt
 
     End Function
+
+    Private Class StringOnlyBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Throw New System.Runtime.Serialization.SerializationException(typeName & " is not a string")
+        End Function
+    End Class
 
 End Class

@@ -11,7 +11,10 @@ Public Class TweakedTextBox
     Public Event EnterPressed As EventHandler
 
     Overrides Function PreProcessMessage(ByRef msg As System.Windows.Forms.Message) As Boolean
-        If msg.WParam.ToInt64() = CType(Keys.Enter, Int64) AndAlso Me.Multiline Then
+        ' Only the key-down message (WM_KEYDOWN, &H100) counts: the character and key-up messages of
+        ' the same key carry Enter's code too.
+        Dim EnterDown As Boolean = msg.Msg = &H100 AndAlso msg.WParam.ToInt64() = CType(Keys.Enter, Int64)
+        If EnterDown AndAlso Me.Multiline Then
             Dim cursorPos As Integer
             Dim preText As String
             Dim postText As String
@@ -20,12 +23,13 @@ Public Class TweakedTextBox
             postText = Me.Text.Substring(cursorPos + Me.SelectionLength)
             Me.Text = preText & vbNewLine & postText
             Me.SelectionStart = cursorPos + 2
+            PreProcessMessage = True
         Else
-            MyBase.PreProcessMessage(msg)
+            PreProcessMessage = MyBase.PreProcessMessage(msg)
         End If
 
 
-        If (msg.WParam.ToInt64() = CType(Keys.Enter, Int64)) Then
+        If EnterDown Then
             RaiseEvent EnterPressed(Me, Nothing)
         End If
     End Function

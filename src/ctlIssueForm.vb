@@ -263,6 +263,7 @@ Public Class ctlIssueForm
       ' Otherwise fld is Nothing.
       fld = GetFieldBySystemName(CType(arrFieldControls.Item(i), Control).Name)
       BindControl(CType(arrFieldControls.Item(i), Control), fld)
+      If fld.SystemName = "remarks" Then RemarksField = fld
       If fld.CanNotify Then
         boxNoty = New NotifyBoxBinder(fld, CType(arrNotyCheckboxes.Item(fld.SystemName & "_notify"), CheckBox))
       End If
@@ -532,13 +533,14 @@ Public Class ctlIssueForm
         End If
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        Dim file As FileStream = New FileStream(d.FileName, FileMode.Open, FileAccess.Read)
-        Dim att As Microsoft.Web.Services2.Attachments.Attachment
-        att = New Microsoft.Web.Services2.Attachments.Attachment("none", file)
-        ' WSE 2.0 sends attachments in RequestSoapContext with the next call, so this must come
-        ' before AddAttachment.
-        BTService.RequestSoapContext.Attachments.Add(att)
-        BTService.AddAttachment(Issue.IssueNumber, New IO.FileInfo(d.FileName).Name)
+        Using file As FileStream = New FileStream(d.FileName, FileMode.Open, FileAccess.Read)
+          Dim att As Microsoft.Web.Services2.Attachments.Attachment
+          att = New Microsoft.Web.Services2.Attachments.Attachment("none", file)
+          ' WSE 2.0 sends attachments in RequestSoapContext with the next call, so this must come
+          ' before AddAttachment.
+          BTService.RequestSoapContext.Attachments.Add(att)
+          BTService.AddAttachment(Issue.IssueNumber, New IO.FileInfo(d.FileName).Name)
+        End Using
         ShowAttachments()
         System.Windows.Forms.Cursor.Current = Cursors.Default
       End If
@@ -599,18 +601,22 @@ Public Class ctlIssueForm
       Exit Sub
     End If
 
-    ' IsNumeric accepts decimals, which CInt rounds. For example, "12.5" becomes 12.
-    Dim FoundIssue As SynoNix.Calsatia.BugTrackingIssue = BTService.GetIssueByNum(CInt(txtNum.Text))
-    If IsNothing(FoundIssue) Then
-      MsgBox("Issue number " & txtNum.Text & " was not found", MsgBoxStyle.Exclamation, "Calsatia")
-      txtNum.Select()
-      Exit Sub
-    End If
-    If Not NewForm Then
-      ShowIssue(FoundIssue)
-    Else
-      SwitchIssue(FoundIssue)
-    End If
+    Try
+      ' IsNumeric accepts decimals, which CInt rounds. For example, "12.5" becomes 12.
+      Dim FoundIssue As SynoNix.Calsatia.BugTrackingIssue = BTService.GetIssueByNum(CInt(txtNum.Text))
+      If IsNothing(FoundIssue) Then
+        MsgBox("Issue number " & txtNum.Text & " was not found", MsgBoxStyle.Exclamation, "Calsatia")
+        txtNum.Select()
+        Exit Sub
+      End If
+      If Not NewForm Then
+        ShowIssue(FoundIssue)
+      Else
+        SwitchIssue(FoundIssue)
+      End If
+    Catch ex As Exception
+      MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Calsatia - Error")
+    End Try
   End Sub
 
   Private Sub txtNum_EnterPressed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNum.EnterPressed
@@ -628,18 +634,20 @@ Public Class ctlIssueForm
 
       ' Enter in a multiline box replaces the selection with CrLf. For "abcd" with the caret at 2,
       ' the text becomes "ab" & CrLf & "cd" with the caret at 4.
-      If msg.WParam.ToInt64 = 13 AndAlso Multiline Then
+      ' Only the key-down message (WM_KEYDOWN, &H100) counts; the character message carries 13 too.
+      If msg.Msg = &H100 AndAlso msg.WParam.ToInt64 = 13 AndAlso Multiline Then
         'This should be the Enter Key...
         CurPos = SelectionStart
         bi = Text.Substring(0, CurPos)
         af = Text.Substring(CurPos + SelectionLength)
         Text = bi & ControlChars.CrLf & af
         SelectionStart = CurPos + 2
+        AddLines = True
       Else
-        MyBase.PreProcessMessage(msg)
+        AddLines = MyBase.PreProcessMessage(msg)
       End If
 
-      ' AddLines is never assigned, so this returns False.
+      ' True when the line break was added here or the base class handled the key.
       Return AddLines
     End Function
   End Class

@@ -27,6 +27,7 @@ Public Class ctlRemarks
     Public Sub Clear()
         For Each row As Control In Rows
             Me.Controls.Remove(row)
+            row.Dispose()
         Next
         Rows.Clear()
         ' 32 is the header's designer height.

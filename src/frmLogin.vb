@@ -31,7 +31,7 @@ Public Class frmLogin
             If Mode = LoginMode.Relogin Then
                 cboAccounts.Items.AddRange(BTService.GetAccountsList)
                 cboAccounts.SelectedItem = objConnect.Accc
-                txtAcc.Text = Settings.AppSetting.Item("acc")
+                txtAcc.Text = objConnect.Accc
                 txtAcc.Visible = False
                 cboAccounts.Visible = True
             Else

@@ -41,11 +41,11 @@ Public Class IssueTests
             s.Login()
             s.Toolbar("View Issue")
             Dim form As ctlIssueForm = s.Window(Of ctlIssueForm)("View Issue")
-            For Each num As String In {"abc", "999", "2"}
+            For Each num As String In {"abc", "999", "99999999999", "2"}
                 Ui.Fill(form, "txtNum", num)
-                Ui.Click(form, "btnShow")
+                Ui.PressEnter(form.txtNum)
             Next
-            Assert.Equal({"Please type a valid issue number", "Issue number 999 was not found"}, s.Ui.Messages)
+            Assert.Equal({"Please type a valid issue number", "Issue number 999 was not found", "Arithmetic operation resulted in an overflow."}, s.Ui.Messages)
             Assert.Equal("Issue #2", form.Parent.Text)
             Assert.Equal("Toolbar icons blurred on large fonts", Ui.Find(Of TextBox)(form, "title").Text)
 
@@ -58,9 +58,26 @@ Public Class IssueTests
             Ui.Click(form, "btnSaveUp")
             Assert.Equal("Remarks (1)", form.tabRemarks.Text)
             Assert.Contains(form.tabRemarks, form.tabInfo.TabPages.Cast(Of TabPage))
-            Assert.Equal("Seen on two machines", form.RemarksBoard.Controls.OfType(Of ctlRemarkRow).Single().Remark)
+            Dim first As ctlRemarkRow = form.RemarksBoard.Controls.OfType(Of ctlRemarkRow).Single()
+            Assert.Equal("Seen on two machines", first.Remark)
             Assert.Equal("", Ui.Find(Of TextBox)(form, "remarks").Text)
+
+            Ui.Fill(form, "remarks", "Fixed by the new icons")
+            Ui.Click(form, "btnSaveUp")
+            Assert.Equal("Remarks (2)", form.tabRemarks.Text)
+            Assert.True(first.IsDisposed)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub EnterInAMultilineBoxAddsOneLineBreakAndIsRaisedOnce()
+        Dim box As New TweakedTextBox With {.Multiline = True, .Text = "ab"}
+        box.SelectionStart = 1
+        Dim pressed As Integer = 0
+        AddHandler box.EnterPressed, Sub() pressed += 1
+        Assert.True(Ui.PressEnter(box))
+        Assert.Equal("a" & vbCrLf & "b", box.Text)
+        Assert.Equal(1, pressed)
     End Sub
 
     <Fact>

@@ -62,6 +62,13 @@ Public Class LoginTests
             Assert.Equal("Your current account has been changed to globex", s.Ui.Messages.Last())
             Assert.Equal("globex", s.Connect.Accc)
             Assert.Equal("MM/dd/yyyy", s.Connect.DateFormat)
+
+            ' The account shown is the session's, even where another is saved.
+            Session.StoreSettings("acc", "acme", "user", "alice", "pass", "alice-pass")
+            s.Ui.Answer(Sub(f) Ui.Click(f, "btnLogin"))
+            s.Menu("Relogin")
+            Assert.Equal("Relogged in successfully", s.Ui.Messages.Last())
+            Assert.Equal("globex", s.Connect.Accc)
         End Using
     End Sub
 

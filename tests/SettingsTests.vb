@@ -18,6 +18,11 @@ Public Class SettingsTests
         Assert.Equal("s3cret-pass", Settings.AppSetting("pass"))
         Assert.Equal("7", Settings.AppSetting("versioncheckinterval"))
         IO.File.Delete(Session.SettingsFile)
+
+        ' Decrypted data that names any type but a string is refused.
+        Dim crypt As New SymEncryptObject
+        Dim key() As Byte = crypt.CreateKeyBytesFromPassword("key")
+        Assert.Throws(Of Runtime.Serialization.SerializationException)(Function() crypt.DecryptFromString(crypt.EncryptToString(New Collections.ArrayList, key), key))
     End Sub
 End Class
 

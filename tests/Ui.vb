@@ -69,6 +69,16 @@ Public Class Ui
         Find(Of Button)(f, name).PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' Hands a box the key-down, character and key-up messages of one Enter press, as the message
+    ''' loop does; returns whether it handled the key-down.
+    ''' </summary>
+    Public Shared Function PressEnter(ByVal box As Control) As Boolean
+        PressEnter = box.PreProcessMessage(Message.Create(box.Handle, &H100, New IntPtr(13), IntPtr.Zero))
+        box.PreProcessMessage(Message.Create(box.Handle, &H102, New IntPtr(13), IntPtr.Zero))
+        box.PreProcessMessage(Message.Create(box.Handle, &H101, New IntPtr(13), IntPtr.Zero))
+    End Function
+
     ''' <summary>Raises a control's event, such as DoubleClick, through its protected On method.</summary>
     Public Shared Sub Raise(ByVal c As Control, ByVal eventName As String)
         c.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
