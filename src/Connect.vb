@@ -19,14 +19,14 @@ Public Class Connect
     Dim BTService As New Calsatia.BugTrackingWse
     Public _addInInstance As AddIn
 
-    Public Accc As String
+    Public Acc As String
     Public User As String
     Public Pass As String
 
     Private _dateFormat As String = ""
 
     '''''''login status
-    Dim isLogedOn As Boolean
+    Dim isLoggedOn As Boolean
 
     Dim addInInst As EnvDTE.AddIn
     Public ReadOnly Property DateFormat() As String
@@ -301,13 +301,13 @@ Public Class Connect
                 Case "SynoNix.Connect.Relogin"
                     ' Unsupported hides the item, so Relogin shows only after a login, and
                     ' Login and Register only before one.
-                    If isLogedOn Then
+                    If isLoggedOn Then
                         status = vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled
                     Else
                         status = vsCommandStatus.vsCommandStatusUnsupported
                     End If
                 Case "SynoNix.Connect.Login", "SynoNix.Connect.Register"
-                    If Not isLogedOn Then
+                    If Not isLoggedOn Then
                         status = vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled
                     Else
                         status = vsCommandStatus.vsCommandStatusUnsupported
@@ -350,7 +350,7 @@ Public Class Connect
 
                     ''  adding login
                 Case "SynoNix.Connect.Relogin"
-                    ' Relogin leaves isLogedOn unchanged, whatever the dialog returns.
+                    ' Relogin leaves isLoggedOn unchanged, whatever the dialog returns.
                     Dim o As New frmLogin(BTService, Me, LoginMode.Relogin)
                     o.ShowDialog()
                     _dateFormat = ""
@@ -359,7 +359,7 @@ Public Class Connect
                     ' Only an OK result marks the session as logged on; cancelling leaves the
                     ' state as it was.
                     If o.ShowDialog = DialogResult.OK Then
-                        isLogedOn = True
+                        isLoggedOn = True
                     End If
                 Case "SynoNix.Connect.Register"
                     System.Diagnostics.Process.Start("http://www.bugtracker.example/Services/joinPage/joinPage.aspx")
@@ -412,7 +412,7 @@ Public Class Connect
     ''' was not confirmed, and the callers then do nothing.
     ''' </summary>
     Private Function LoginCheck() As Boolean
-        If isLogedOn Then Return True
+        If isLoggedOn Then Return True
         ' A blank interval turns version checks off.
         If Settings.AppSetting("versioncheckinterval") <> "" Then
             ' With no last check stored, lastVersionCheck stays DateTime.MinValue and the check runs.
@@ -431,13 +431,13 @@ Public Class Connect
         ' "no". A failed attempt falls through to the dialog instead of returning False.
         If Settings.AppSetting("acc") <> "" And Settings.AppSetting("user") <> "" And Settings.AppSetting("pass") <> "" And Settings.AppSetting("AutoLogin") <> "no" Then
             If Utils.DoLogin(BTService, Settings.AppSetting("acc"), Settings.AppSetting("user"), Settings.AppSetting("pass"), False) Then
-                isLogedOn = True
+                isLoggedOn = True
                 Return True
             End If
         End If
         Dim f As New frmLogin(BTService, Me, LoginMode.AutoLogin)
         If f.ShowDialog = DialogResult.OK Then
-            isLogedOn = True
+            isLoggedOn = True
             Return True
         End If
         Return False

@@ -30,8 +30,8 @@ Public Class frmLogin
         Try
             If Mode = LoginMode.Relogin Then
                 cboAccounts.Items.AddRange(BTService.GetAccountsList)
-                cboAccounts.SelectedItem = objConnect.Accc
-                txtAcc.Text = objConnect.Accc
+                cboAccounts.SelectedItem = objConnect.Acc
+                txtAcc.Text = objConnect.Acc
                 txtAcc.Visible = False
                 cboAccounts.Visible = True
             Else
@@ -77,7 +77,7 @@ Public Class frmLogin
                 Case LoginMode.Login
                     MsgBox("Logged in successfully", MsgBoxStyle.Information, "Calsatia")
                 Case LoginMode.Relogin
-                    If objConnect.Accc <> txtAcc.Text Then
+                    If objConnect.Acc <> txtAcc.Text Then
                         MsgBox("Your current account has been changed to " + txtAcc.Text, MsgBoxStyle.Information, "Calsatia")
                     ElseIf objConnect.User <> txtUser.Text Then
                         MsgBox("Your current username has been changed to " + txtUser.Text, MsgBoxStyle.Information, "Calsatia")
@@ -86,7 +86,7 @@ Public Class frmLogin
                     End If
             End Select
 
-            objConnect.Accc = txtAcc.Text
+            objConnect.Acc = txtAcc.Text
             objConnect.User = txtUser.Text
             objConnect.Pass = txtPass.Text
 

@@ -60,7 +60,7 @@ Public Class LoginTests
             s.Menu("Relogin")
             Assert.Equal({"acme", "globex"}, accounts)
             Assert.Equal("Your current account has been changed to globex", s.Ui.Messages.Last())
-            Assert.Equal("globex", s.Connect.Accc)
+            Assert.Equal("globex", s.Connect.Acc)
             Assert.Equal("MM/dd/yyyy", s.Connect.DateFormat)
 
             ' The account shown is the session's, even where another is saved.
@@ -68,7 +68,7 @@ Public Class LoginTests
             s.Ui.Answer(Sub(f) Ui.Click(f, "btnLogin"))
             s.Menu("Relogin")
             Assert.Equal("Relogged in successfully", s.Ui.Messages.Last())
-            Assert.Equal("globex", s.Connect.Accc)
+            Assert.Equal("globex", s.Connect.Acc)
         End Using
     End Sub
 
