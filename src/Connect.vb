@@ -209,17 +209,17 @@ Public Class Connect
         Dim cbs As CommandBars = _applicationObject.CommandBars
         Dim cmds As EnvDTE80.Commands2 = _applicationObject.Commands
 
-        Dim sMenuName As String
-        sMenuName = "Calsatia Bar"
+        Dim sBarName As String
+        sBarName = "Calsatia Bar"
 
         Dim cbrMainToolBar As CommandBar
 
         ' Indexing a missing bar by name throws, so the bar is created only when absent and
         ' reused afterwards.
         Try
-            cbrMainToolBar = cbs(sMenuName)
+            cbrMainToolBar = cbs(sBarName)
         Catch ex As Exception
-            cbrMainToolBar = cbs.Add(sMenuName)
+            cbrMainToolBar = cbs.Add(sBarName)
             cbrMainToolBar.Position = MsoBarPosition.msoBarTop
             cbrMainToolBar.Visible = True
         End Try

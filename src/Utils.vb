@@ -29,22 +29,22 @@ Module Utils
                  progid, _
                  my_control)
 
-        Dim ewlResults As ctlWelcomeReports
-        Dim ewlQuickReport As ctlQuickReport
+        Dim uWelcome As ctlWelcomeReports
+        Dim uQuickReport As ctlQuickReport
 
         If ctlType = "SynoNix.ctlWelcomeReports" Then
-            ewlResults = my_control
-            ewlResults._applicationObject = _applicationObject
-            ewlResults._addInInstance = _addInInstance
-            ewlResults.Dock = DockStyle.Fill
-            my_control = ewlResults
+            uWelcome = my_control
+            uWelcome._applicationObject = _applicationObject
+            uWelcome._addInInstance = _addInInstance
+            uWelcome.Dock = DockStyle.Fill
+            my_control = uWelcome
 
         ElseIf ctlType = "SynoNix.ctlQuickReport" Then
-            ewlQuickReport = my_control
-            ewlQuickReport._applicationObject = _applicationObject
-            ewlQuickReport._addInInstance = _addInInstance
-            ewlQuickReport.Dock = DockStyle.Fill
-            my_control = ewlQuickReport
+            uQuickReport = my_control
+            uQuickReport._applicationObject = _applicationObject
+            uQuickReport._addInInstance = _addInInstance
+            uQuickReport.Dock = DockStyle.Fill
+            my_control = uQuickReport
         End If
 
 

@@ -47,7 +47,7 @@ Friend WithEvents lstFiles As System.Windows.Forms.ListBox
 Friend WithEvents btnAttDelete As System.Windows.Forms.Button
 Friend WithEvents btnAttOpen As System.Windows.Forms.Button
 Friend WithEvents grpGetNumber As System.Windows.Forms.GroupBox
-Friend WithEvents lblAcc As System.Windows.Forms.Label
+Friend WithEvents lblNum As System.Windows.Forms.Label
 Friend WithEvents btnShow As System.Windows.Forms.Button
 Friend WithEvents txtNum As SynoNix.TweakedTextBox
 
@@ -71,7 +71,7 @@ Friend WithEvents txtNum As SynoNix.TweakedTextBox
   Me.pic = New System.Windows.Forms.PictureBox
   Me.Panel2 = New System.Windows.Forms.Panel
   Me.grpGetNumber = New System.Windows.Forms.GroupBox
-  Me.lblAcc = New System.Windows.Forms.Label
+  Me.lblNum = New System.Windows.Forms.Label
   Me.btnShow = New System.Windows.Forms.Button
   Me.txtNum = New SynoNix.TweakedTextBox
   Me.btnSaveUp = New System.Windows.Forms.Button
@@ -253,7 +253,7 @@ Friend WithEvents txtNum As SynoNix.TweakedTextBox
   '
   'grpGetNumber
   '
-  Me.grpGetNumber.Controls.Add(Me.lblAcc)
+  Me.grpGetNumber.Controls.Add(Me.lblNum)
   Me.grpGetNumber.Controls.Add(Me.btnShow)
   Me.grpGetNumber.Controls.Add(Me.txtNum)
   Me.grpGetNumber.FlatStyle = System.Windows.Forms.FlatStyle.System
@@ -264,13 +264,13 @@ Friend WithEvents txtNum As SynoNix.TweakedTextBox
   Me.grpGetNumber.TabStop = False
   Me.grpGetNumber.Visible = False
   '
-  'lblAcc
+  'lblNum
   '
-  Me.lblAcc.Location = New System.Drawing.Point(6, 12)
-  Me.lblAcc.Name = "lblAcc"
-  Me.lblAcc.Size = New System.Drawing.Size(48, 12)
-  Me.lblAcc.TabIndex = 1
-  Me.lblAcc.Text = "Issue #:"
+  Me.lblNum.Location = New System.Drawing.Point(6, 12)
+  Me.lblNum.Name = "lblNum"
+  Me.lblNum.Size = New System.Drawing.Size(48, 12)
+  Me.lblNum.TabIndex = 1
+  Me.lblNum.Text = "Issue #:"
   '
   'btnShow
   '

@@ -88,7 +88,7 @@ Public Class ctlIssueForm
     ShowInfo()
     SetWidths()
     tabInfo.SelectedIndex = 0
-    ShowSubmittenOn()
+    ShowSubmittedOn()
     If Issue.IsReadOnly Then
       btnSaveUp.Enabled = False
       btnSaveDown.Enabled = False
@@ -228,7 +228,7 @@ Public Class ctlIssueForm
     End If
   End Sub
 
-  Private Sub ShowSubmittenOn()
+  Private Sub ShowSubmittedOn()
     lblSubmittedOn.Text = CType(IIf(Issue.IssueNumber = 0, "", "Submitted On: " & Issue.SubmittedOn), String).ToString
   End Sub
   Private Sub BindControl(ByVal ctl As Control, ByVal fld As SynoNix.Calsatia.IssueField)
@@ -269,7 +269,7 @@ Public Class ctlIssueForm
       End If
     Next
 
-    ShowSubmittenOn()
+    ShowSubmittedOn()
     ' Remarks reload only when the last save carried a remark. Attachments are not reloaded.
     ShowInfo(RemarksAdded, False)
     Win.Caption = "Issue #" & Me.Issue.IssueNumber
@@ -594,7 +594,7 @@ Public Class ctlIssueForm
   Private Sub btnShow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShow.Click
     ' True when an issue is already shown. In that case the controls are rebound rather than
     ' built.
-    Dim NewForm As Boolean = Not IsNothing(Issue)
+    Dim IssueShown As Boolean = Not IsNothing(Issue)
     If Not IsNumeric(Trim(txtNum.Text)) Then
       MsgBox("Please type a valid issue number", MsgBoxStyle.Exclamation, "Calsatia")
       txtNum.Select()
@@ -609,7 +609,7 @@ Public Class ctlIssueForm
         txtNum.Select()
         Exit Sub
       End If
-      If Not NewForm Then
+      If Not IssueShown Then
         ShowIssue(FoundIssue)
       Else
         SwitchIssue(FoundIssue)

@@ -87,23 +87,23 @@ Public Class ctlQuickReport
 
     Private Sub dgrReport_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgrReport.DoubleClick
         Dim issueNum As Integer
-        Dim TempIs As SynoNix.Calsatia.BugTrackingIssue
+        Dim FoundIssue As SynoNix.Calsatia.BugTrackingIssue
         Dim IssueFrm As ctlIssueForm
 
         Try
             ' The issue number comes from the first column of the current row.
             issueNum = dgrReport.Item(dgrReport.CurrentRowIndex, 0)
-            TempIs = BTService.GetIssueByNum(issueNum)
+            FoundIssue = BTService.GetIssueByNum(issueNum)
             IssueFrm = New ctlIssueForm()
             Dim ctrl As System.Windows.Forms.UserControl = IssueFrm
-            Dim wnd As Window = Utils.CreateToolWindow(cnObj, ctrl, "Issue #" & TempIs.IssueNumber, _applicationObject, _addInInstance, BTService, "SynoNix.ctlIssueForm")
+            Dim wnd As Window = Utils.CreateToolWindow(cnObj, ctrl, "Issue #" & FoundIssue.IssueNumber, _applicationObject, _addInInstance, BTService, "SynoNix.ctlIssueForm")
             IssueFrm = ctrl
             With IssueFrm
                 .BTService = Me.BTService
                 .Win = wnd
                 .DateFormat = cnObj.DateFormat
                 .Dock = DockStyle.Fill
-                .ShowIssue(TempIs)
+                .ShowIssue(FoundIssue)
             End With
 
         Catch ex As Exception
