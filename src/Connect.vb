@@ -28,7 +28,6 @@ Public Class Connect
     '''''''login status
     Dim isLoggedOn As Boolean
 
-    Dim addInInst As EnvDTE.AddIn
     Public ReadOnly Property DateFormat() As String
         Get
             ' An empty string marks the format as not fetched yet, so the service is asked
@@ -258,12 +257,10 @@ Public Class Connect
     Private Function getImage(ByVal name As String) As stdole.IPictureDisp
         Dim pic As stdole.IPictureDisp = Nothing
         Try
-            Dim bmpTemp As Image
-            bmpTemp = Utils.GetImg(name)
             ' Reading the image back from an ImageList returns it at the list's ImageSize,
             ' which is 16x16 by default.
             Dim ilAll As New ImageList
-            ilAll.Images.Add(bmpTemp)
+            ilAll.Images.Add(Utils.GetImg(name))
             pic = ConvertImage.Convert(ilAll.Images(0))
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -501,8 +498,6 @@ Public Class ConvertImage
     ''' .NET Image into the IPictureDisp that CommandBarButton.Picture and Mask take.
     ''' </summary>
     Public Shared Function Convert(ByVal Image As Image) As stdole.IPictureDisp
-        Dim pict As stdole.IPictureDisp
-        pict = CType(AxHost.GetIPictureFromPicture(Image), stdole.IPictureDisp)
-        Return pict
+        Return CType(AxHost.GetIPictureFromPicture(Image), stdole.IPictureDisp)
     End Function
 End Class

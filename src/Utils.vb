@@ -37,14 +37,12 @@ Module Utils
             uWelcome._applicationObject = _applicationObject
             uWelcome._addInInstance = _addInInstance
             uWelcome.Dock = DockStyle.Fill
-            my_control = uWelcome
 
         ElseIf ctlType = "SynoNix.ctlQuickReport" Then
             uQuickReport = my_control
             uQuickReport._applicationObject = _applicationObject
             uQuickReport._addInInstance = _addInInstance
             uQuickReport.Dock = DockStyle.Fill
-            my_control = uQuickReport
         End If
 
 

@@ -128,7 +128,7 @@ Public Class ctlIssueForm
     lbl.Dock = DockStyle.Left
 
     ' Required fields get a star, e.g. "Title*:".
-    lbl.Text = fld.Caption & CType(IIf(fld.IsRequired, "*:", ":"), String).ToString
+    lbl.Text = fld.Caption & IIf(fld.IsRequired, "*:", ":")
     ctrlField = BuildFieldControl(fld)
     ctrlField.Dock = DockStyle.Top
     pnl.DockPadding.Right = 5 'Let space between control and sides
@@ -229,7 +229,7 @@ Public Class ctlIssueForm
   End Sub
 
   Private Sub ShowSubmittedOn()
-    lblSubmittedOn.Text = CType(IIf(Issue.IssueNumber = 0, "", "Submitted On: " & Issue.SubmittedOn), String).ToString
+    lblSubmittedOn.Text = IIf(Issue.IssueNumber = 0, "", "Submitted On: " & Issue.SubmittedOn)
   End Sub
   Private Sub BindControl(ByVal ctl As Control, ByVal fld As SynoNix.Calsatia.IssueField)
     Dim txtBind As TextBinder
@@ -389,7 +389,6 @@ Public Class ctlIssueForm
     Dim lastRowDateTime As String
     Dim dt As DataTable
     Dim dr As DataRow
-    Dim ex As Exception
 
     Try
       lstHistory.Items.Clear()
@@ -419,7 +418,7 @@ Public Class ctlIssueForm
         lastRowDateTime = dr("Date").ToString & dr("Time").ToString & dr("UserName").ToString
       Next
 
-    Catch ex
+    Catch ex As Exception
       MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Calsatia - Error")
     End Try
   End Sub
@@ -428,7 +427,6 @@ Public Class ctlIssueForm
     Dim ShowTabs As Boolean
     Dim dt As DataTable
     Dim dr As DataRow
-    Dim ex As Exception
 
     Try
 
@@ -458,7 +456,7 @@ Public Class ctlIssueForm
         End If
       End If
 
-    Catch ex
+    Catch ex As Exception
       MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Calsatia - Error")
     End Try
 
@@ -467,7 +465,6 @@ Public Class ctlIssueForm
   Private Sub ShowAttachments()
     Dim Attachments() As String
     Dim Attachment As String
-    Dim ex As Exception
 
     Try
       lstFiles.Items.Clear()
@@ -485,7 +482,7 @@ Public Class ctlIssueForm
       ' GetMaxAttachmentSize returns 0 when the service call fails, which also disables Add.
       btnAttAdd.Enabled = GetMaxAttachmentSize() > 0
 
-    Catch ex
+    Catch ex As Exception
       MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Calsatia - Error")
     End Try
 
@@ -525,9 +522,8 @@ Public Class ctlIssueForm
             Exit Sub
           Case Else
         End Select
-        Dim f As IO.FileInfo = New IO.FileInfo(d.FileName)
         ' A failed limit lookup gives 0, so every non-empty file is refused.
-        If f.Length > GetMaxAttachmentSize() Then
+        If fi.Length > GetMaxAttachmentSize() Then
           MsgBox("File size exceeds the limit", MsgBoxStyle.Exclamation, "Calsatia")
           Exit Sub
         End If
@@ -539,7 +535,7 @@ Public Class ctlIssueForm
           ' WSE 2.0 sends attachments in RequestSoapContext with the next call, so this must come
           ' before AddAttachment.
           BTService.RequestSoapContext.Attachments.Add(att)
-          BTService.AddAttachment(Issue.IssueNumber, New IO.FileInfo(d.FileName).Name)
+          BTService.AddAttachment(Issue.IssueNumber, fi.Name)
         End Using
         ShowAttachments()
         System.Windows.Forms.Cursor.Current = Cursors.Default

@@ -95,9 +95,7 @@ Public Class ctlQuickReport
             issueNum = dgrReport.Item(dgrReport.CurrentRowIndex, 0)
             FoundIssue = BTService.GetIssueByNum(issueNum)
             IssueFrm = New ctlIssueForm()
-            Dim ctrl As System.Windows.Forms.UserControl = IssueFrm
-            Dim wnd As Window = Utils.CreateToolWindow(cnObj, ctrl, "Issue #" & FoundIssue.IssueNumber, _applicationObject, _addInInstance, BTService, "SynoNix.ctlIssueForm")
-            IssueFrm = ctrl
+            Dim wnd As Window = Utils.CreateToolWindow(cnObj, IssueFrm, "Issue #" & FoundIssue.IssueNumber, _applicationObject, _addInInstance, BTService, "SynoNix.ctlIssueForm")
             With IssueFrm
                 .BTService = Me.BTService
                 .Win = wnd

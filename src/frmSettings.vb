@@ -19,7 +19,7 @@ Public Class frmSettings
             txtInterval.Focus()
             Exit Sub
         End If
-        Settings.AppSetting.Item("AutoLogin") = CType(IIf(chkAutoLogin.Checked, "yes", "no"), String)
+        Settings.AppSetting.Item("AutoLogin") = IIf(chkAutoLogin.Checked, "yes", "no")
         Settings.AppSetting.Item("versioncheckinterval") = Trim(txtInterval.Text)
         Settings.SaveSettings()
         DialogResult = System.Windows.Forms.DialogResult.OK
