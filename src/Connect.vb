@@ -91,24 +91,24 @@ Public Class Connect
                     ' Each command is added in its own Try, so one failure doesn't stop the
                     ' rest. The full name becomes "SynoNix.Connect.Welcome", which
                     ' QueryStatus and Exec match on. False makes the bitmap number refer to
-                    ' the add-in's own resources. 3 is Supported (1) Or Enabled (2), so the
-                    ' item starts enabled. The AddControl position sets the order in the
+                    ' the add-in's own resources. Supported Or Enabled makes the item start
+                    ' enabled. The AddControl position sets the order in the
                     ' popup.
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Welcome", "Welcome Reports", "Welcome Reports", False, 4, New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Welcome", "Welcome Reports", "Welcome Reports", False, 4, New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 1)
                     End If
                 Catch
                 End Try
                 Try
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "NewIssue", "New Issue", "New Issue", False, 2, New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "NewIssue", "New Issue", "New Issue", False, 2, New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 2)
                     End If
                 Catch
                 End Try
                 Try
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "ViewIssue", "View Issue", "View Issue", False, 3, New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "ViewIssue", "View Issue", "View Issue", False, 3, New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
 
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 3)
@@ -116,7 +116,7 @@ Public Class Connect
                 Catch
                 End Try
                 Try
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "QuickReport", "Quick Report", "Quick Report", False, 1, New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "QuickReport", "Quick Report", "Quick Report", False, 1, New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
 
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 4)
@@ -125,7 +125,7 @@ Public Class Connect
                 End Try
                 Try
                     ' True with no bitmap number gives these items a built-in Office icon.
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Relogin", "Relogin", "Relogin", True, , New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Relogin", "Relogin", "Relogin", True, , New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
 
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 5)
@@ -133,7 +133,7 @@ Public Class Connect
                 Catch
                 End Try
                 Try
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Login", "Login", "Login", True, , New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Login", "Login", "Login", True, , New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
 
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 6)
@@ -141,7 +141,7 @@ Public Class Connect
                 Catch
                 End Try
                 Try
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Register", "Register", "Register", True, , New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Register", "Register", "Register", True, , New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
 
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 7)
@@ -149,7 +149,7 @@ Public Class Connect
                 Catch
                 End Try
                 Try
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Settings", "Settings...", "Settings", True, , New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "Settings", "Settings...", "Settings", True, , New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
 
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 8)
@@ -157,7 +157,7 @@ Public Class Connect
                 Catch
                 End Try
                 Try
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "About", "About Calsatia Add-in...", "About Calsatia Add-in", True, , New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "About", "About Calsatia Add-in...", "About Calsatia Add-in", True, , New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
 
                     If Not objCommand Is Nothing And Not cbpPopup Is Nothing Then
                         objCommand.AddControl(cbpPopup.CommandBar, 9)
@@ -166,7 +166,7 @@ Public Class Connect
                 End Try
                 Try
                     ' A new issue from each selected task, on the Task List's context menu.
-                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "NewIssueTask", "New Issue", "New Issue", False, 2, New Object() {}, 3, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
+                    Dim objCommand As Command = cmds.AddNamedCommand2(_addInInstance, "NewIssueTask", "New Issue", "New Issue", False, 2, New Object() {}, vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled, vsCommandStyle.vsCommandStylePictAndText, vsCommandControlType.vsCommandControlTypeButton)
                     If Not objCommand Is Nothing Then
                         objCommand.AddControl(cdb("Task List"), 1)
                     End If
@@ -325,13 +325,12 @@ Public Class Connect
                     btnWelcome_Click(Nothing, Nothing)
                 Case "SynoNix.Connect.NewIssue"
                     btnNewIssue_Click(Nothing, Nothing)
-                ' The GUID names the Task List window, as the cast to TaskList shows. One New
-                ' Issue window opens per selected task; with nothing selected, none opens.
+                ' One New Issue window opens per selected task; with nothing selected, none opens.
                 Case "SynoNix.Connect.NewIssueTask"
                     '''' get the selectedTask from current TaskList 
                     '''' parse on the Descriptions of IssueForm 
 
-                    Dim taskList As TaskList = CType(_applicationObject.Windows.Item("{4A9B7E51-AA16-11D0-A8C5-00A0C921A4D2}").Object, TaskList)
+                    Dim taskList As TaskList = CType(_applicationObject.Windows.Item(EnvDTE.Constants.vsWindowKindTaskList).Object, TaskList)
                     '' get task
                     Dim target As TaskItem
                     For Each target In taskList.SelectedItems
@@ -359,7 +358,7 @@ Public Class Connect
                         isLoggedOn = True
                     End If
                 Case "SynoNix.Connect.Register"
-                    System.Diagnostics.Process.Start("http://www.bugtracker.example/Services/joinPage/joinPage.aspx")
+                    System.Diagnostics.Process.Start(Utils.RegisterUrl)
                 Case "SynoNix.Connect.Settings"
                     Dim o As New frmSettings()
                     o.ShowDialog()

@@ -630,8 +630,8 @@ Public Class ctlIssueForm
 
       ' Enter in a multiline box replaces the selection with CrLf. For "abcd" with the caret at 2,
       ' the text becomes "ab" & CrLf & "cd" with the caret at 4.
-      ' Only the key-down message (WM_KEYDOWN, &H100) counts; the character message carries 13 too.
-      If msg.Msg = &H100 AndAlso msg.WParam.ToInt64 = 13 AndAlso Multiline Then
+      ' Only the key-down message (WM_KEYDOWN, &H100) counts; the character message carries Enter's code too.
+      If msg.Msg = &H100 AndAlso msg.WParam.ToInt64 = Keys.Enter AndAlso Multiline Then
         'This should be the Enter Key...
         CurPos = SelectionStart
         bi = Text.Substring(0, CurPos)

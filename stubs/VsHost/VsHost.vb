@@ -456,7 +456,7 @@ Public Class HostForm
         Dte.CommandBars.Form = Me
         Dte.CommandBars.List.Add(New HostCommandBar("MenuBar", MainMenu))
         Dte.CommandBars.List.Add(New HostCommandBar("Task List", TaskListView.ContextMenuStrip))
-        Dte.Windows.List.Add(New HostWindow("{4A9B7E51-AA16-11D0-A8C5-00A0C921A4D2}", New HostTaskList(TaskListView), Nothing, ToolWindowTabs))
+        Dte.Windows.List.Add(New HostWindow(EnvDTE.Constants.vsWindowKindTaskList, New HostTaskList(TaskListView), Nothing, ToolWindowTabs))
         Connect = Assembly.LoadFrom(Path.Combine(Path.GetDirectoryName(GetType(HostForm).Assembly.Location), "SynoNix.dll")).CreateInstance(AddIn.ProgID)
         AddIn.Object = Connect
         CType(Connect, IDTExtensibility2).OnConnection(Dte.Proxy, ext_ConnectMode.ext_cm_Startup, AddIn.Proxy, custom)
