@@ -292,9 +292,6 @@ Public Class Connect
                     ' These commands are always enabled because their handlers ask for a login
                     ' themselves through LoginCheck.
                     status = vsCommandStatus.vsCommandStatusSupported Or vsCommandStatus.vsCommandStatusEnabled
-
-
-                    ''''''''''''' case relogin/register/login status
                 Case "SynoNix.Connect.Relogin"
                     ' Unsupported hides the item, so Relogin shows only after a login, and
                     ' Login and Register only before one.
@@ -344,7 +341,6 @@ Public Class Connect
                 Case "SynoNix.Connect.QuickReport"
                     btnQuickReport_Click(Nothing, Nothing)
 
-                    ''  adding login
                 Case "SynoNix.Connect.Relogin"
                     ' Relogin leaves isLoggedOn unchanged, whatever the dialog returns.
                     Dim o As New frmLogin(BTService, Me, LoginMode.Relogin)
@@ -365,7 +361,6 @@ Public Class Connect
                 Case "SynoNix.Connect.About"
                     Dim o As New frmAbout()
                     o.ShowDialog()
-                    ''  end added
             End Select
             handled = True
             Exit Sub
