@@ -7,7 +7,7 @@ Module Settings
 
     Public AppSetting As New Collections.Specialized.NameValueCollection
 
-    Private Function SettingsFile() As String
+    Friend Function SettingsFile() As String
         Return IO.Path.Combine(Utils.GetAddinPath(), "SynoNix.settings")
     End Function
 

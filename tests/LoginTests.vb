@@ -39,7 +39,7 @@ Public Class LoginTests
             s.Menu("Login")
             Assert.Equal({"Please type account name", "Please type username", "Please type password", "Login Failed",
                           "Would you like to use this login information next time you login to Calsatia?", "Logged in successfully"}, s.Ui.Messages)
-            Assert.DoesNotContain("alice-pass", IO.File.ReadAllText(Session.SettingsFile))
+            Assert.DoesNotContain("alice-pass", IO.File.ReadAllText(Settings.SettingsFile()))
             Settings.LoadSetting()
             Assert.Equal({"acme", "alice", "alice-pass"}, {Settings.AppSetting("acc"), Settings.AppSetting("user"), Settings.AppSetting("pass")})
         End Using

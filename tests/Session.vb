@@ -5,12 +5,11 @@
 Public Class Session
     Implements IDisposable
 
-    Public Shared ReadOnly SettingsFile As String = IO.Path.Combine(Utils.GetAddinPath(), "SynoNix.settings")
     Public ReadOnly Ui As New Ui
     Public ReadOnly Host As VsHost.HostForm
 
     Public Sub New(Optional ByVal keepSettings As Boolean = False)
-        If Not keepSettings Then IO.File.Delete(SettingsFile)
+        If Not keepSettings Then IO.File.Delete(Settings.SettingsFile())
         Host = New VsHost.HostForm(IO.Path.Combine(Utils.GetAddinPath(), "tasks.txt"))
         Host.Show()
         Ui.Pump()

@@ -3,13 +3,13 @@ Imports SynoNix.Calsatia
 Public Class SettingsTests
     <Fact>
     Public Sub SettingsSurviveSaveAndLoadWithThePasswordEncrypted()
-        IO.File.Delete(Session.SettingsFile)
+        IO.File.Delete(Settings.SettingsFile())
         Settings.LoadSetting()
         Assert.Equal("", "" & Settings.AppSetting("acc"))
 
         Settings.AppSetting("versioncheckinterval") = "7"
         Settings.UpdateLoginInfo("acme", "alice", "s3cret-pass")
-        Assert.DoesNotContain("s3cret-pass", IO.File.ReadAllText(Session.SettingsFile))
+        Assert.DoesNotContain("s3cret-pass", IO.File.ReadAllText(Settings.SettingsFile()))
 
         Settings.AppSetting.Clear()
         Settings.LoadSetting()
@@ -17,7 +17,7 @@ Public Class SettingsTests
         Assert.Equal("alice", Settings.AppSetting.Item("user"))
         Assert.Equal("s3cret-pass", Settings.AppSetting("pass"))
         Assert.Equal("7", Settings.AppSetting("versioncheckinterval"))
-        IO.File.Delete(Session.SettingsFile)
+        IO.File.Delete(Settings.SettingsFile())
 
         ' Decrypted data that names any type but a string is refused.
         Dim crypt As New SymEncryptObject
