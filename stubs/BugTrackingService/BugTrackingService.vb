@@ -269,7 +269,7 @@ Public Class BugTracking
         If st Is Nothing Then Return AddAttachmentResult.InvalidIssueNumber
         If Attached.Count = 0 Then Return AddAttachmentResult.NoFileRecieved
         If Attached.Count > 1 Then Return AddAttachmentResult.MoreThanOneFileRecieved
-        If Attached(0).Length > CInt(Acc.@maxAttachmentSize) Then Return AddAttachmentResult.SizeTooBig
+        If Attached(0).Length > GetMaxAttachmentSize() Then Return AddAttachmentResult.SizeTooBig
         If {".bat", ".exe", ".com", ".config", ".asp", ".aspx", ".asmx"}.Contains(Path.GetExtension(FileName).ToLower()) Then Return AddAttachmentResult.InvalidExtension
         FileCount += 1
         st.Files.Add(New StoredFile With {.Id = FileCount, .Name = FileName, .Owner = User.@name, .Data = Attached(0)})
