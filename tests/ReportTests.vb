@@ -9,6 +9,12 @@ Public Class ReportTests
             s.Login()
             s.Toolbar("Quick Report")
             Dim rep As ctlQuickReport = s.Window(Of ctlQuickReport)("Quick Report")
+            ' Mono's grid throws on leaving before it has data; View Issue still opens with its number box.
+            rep.dgrReport.Focus()
+            s.Toolbar("View Issue")
+            Assert.Empty(s.Ui.Messages)
+            Assert.Equal("View Issue", s.Host.ToolWindowTabs.SelectedTab.Text)
+            Assert.True(s.Window(Of ctlIssueForm)("View Issue").grpGetNumber.Visible)
             Assert.Equal({"Open issues", "My issues", "High priority", "All issues"}, rep.cboReports.Items.Cast(Of ListItem).Select(Function(i) i.Text))
             rep.cboReports.SelectedIndex = 3
             Assert.Equal({1, 2, 3}, CType(rep.dgrReport.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r(0)))

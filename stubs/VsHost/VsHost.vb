@@ -374,7 +374,12 @@ Public Class HostWindow
                 Return
             End If
             If Page.Parent Is Nothing Then Tabs.TabPages.Add(Page)
-            Tabs.SelectedTab = Page
+            Try
+                Tabs.SelectedTab = Page
+            Catch ex As NullReferenceException
+                ' Mono's DataGrid throws on leaving before it has data; the focus has left it now.
+                Tabs.SelectedTab = Page
+            End Try
         End Set
     End Property
 End Class
